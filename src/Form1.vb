@@ -529,7 +529,6 @@ Public Class Form1
 
 
                     Tb_name = "优秀："
-                    Tb_name = Tb_name + Format(fbhs_xj, ".#") & "%    "
                     If fbhs_xj = 0 Then
                         Tb_name = Tb_name + "0%"
                     Else
@@ -542,7 +541,6 @@ Public Class Form1
 
 
                     Tb_name = "良好："
-                    Tb_name = Tb_name + Format(fbhs_xj, ".#") & "%    "
                     If fbhs_xj = 0 Then
                         Tb_name = Tb_name + "0%"
                     Else
@@ -554,7 +552,6 @@ Public Class Form1
 
 
                     Tb_name = "及格："
-                    Tb_name = Tb_name + Format(fbhs_xj, ".#") & "%    "
                     If fbhs_xj = 0 Then
                         Tb_name = Tb_name + "0%"
                     Else
