@@ -163,7 +163,7 @@ Public Class Range
     ''' <summary>
     ''' Gives the cell a copy of its style with one change: a solid fill ("fill"), no fill ("none")
     ''' or a font colour ("font"), from a colour as VB's RGB makes it. Copies are shared by cells
-    ''' with the same style and change.
+    ''' with the same style and change. On the whole sheet only the filled cells are touched.
     ''' </summary>
     Friend Sub Restyle(ByVal change As String, ByVal color As Integer)
         If row = 0 Then

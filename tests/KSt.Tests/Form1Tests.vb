@@ -142,9 +142,9 @@ Public Class Form1Tests
         End Using
         form.Axbo.Save()
         excel.Workbooks.Close()
-        Dim header As IRow = User.Open(file).GetSheetAt(0).GetRow(0)
-        Assert.Equal(32, header.LastCellNum)
-        Assert.Equal("", Text(User.Open(file).GetSheetAt(0), 2, "肺活量得分"))
+        Dim sheet As ISheet = User.Open(file).GetSheetAt(0)
+        Assert.Equal(32, CInt(sheet.GetRow(0).LastCellNum))
+        Assert.Equal("", Text(sheet, 2, "肺活量得分"))
     End Sub
 
     <Fact>
