@@ -51,38 +51,42 @@ Public Class Form1
             MsgBox("请选择年级！", , "提示！")
             Exit Sub
         End If
-        ' Each click starts its own Excel instance and quits it at the end.
+        ' Each click starts its own Excel instance and quits it at the end, also when scoring
+        ' fails.
         ExApp = CreateObject("Excel.Application")
-        Axbo = ExApp.Workbooks.Open(JFile_name)
-        Axsh = Axbo.Worksheets(1)
-        ' The standard workbook is expected next to the executable.
-        Bxbo = ExApp.Workbooks.Open(My.Application.Info.DirectoryPath & "\体质健康标准.xlsx")
-        Button6.Enabled = False
-        m_bol = True
-        nj = Reg_ed()
-        Label1.Visible = True
-        Cursor = Cursors.WaitCursor
-        Label1.Text = "正在进行数据评分，请稍候..."
-        ' The registration result is passed on as the row-limit flag for scoring.
-        Pf_pf(nj)
-        If CheckBox1.Checked = True Then
-            Label1.Text = "正在进行得分分析，请稍候..."
-            Fx_fx(nj)
-        End If
+        Try
+            Axbo = ExApp.Workbooks.Open(JFile_name)
+            Axsh = Axbo.Worksheets(1)
+            ' The standard workbook is expected next to the executable.
+            Bxbo = ExApp.Workbooks.Open(My.Application.Info.DirectoryPath & "\体质健康标准.xlsx")
+            Button6.Enabled = False
+            m_bol = True
+            nj = Reg_ed()
+            Label1.Visible = True
+            Cursor = Cursors.WaitCursor
+            Label1.Text = "正在进行数据评分，请稍候..."
+            ' The registration result is passed on as the row-limit flag for scoring.
+            Pf_pf(nj)
+            If CheckBox1.Checked = True Then
+                Label1.Text = "正在进行得分分析，请稍候..."
+                Fx_fx(nj)
+            End If
 
-        Cursor = Cursors.Default
-        Label1.Visible = False
-        ' Results are written into the imported file itself, replacing its previous contents.
-        Axbo.Save()
+            ' Results are written into the imported file itself, replacing its previous contents.
+            Axbo.Save()
 
-        Bxbo.Save()
-        ExApp.Workbooks.Close()
-        ExApp.Quit()
-        ExApp = Nothing
-        Button1.Enabled = False
-        Button4.Enabled = False
-        Button5.Enabled = True
-        Button6.Enabled = True
+            Bxbo.Save()
+            Button1.Enabled = False
+            Button4.Enabled = False
+            Button5.Enabled = True
+        Finally
+            Cursor = Cursors.Default
+            Label1.Visible = False
+            ExApp.Workbooks.Close()
+            ExApp.Quit()
+            ExApp = Nothing
+            Button6.Enabled = True
+        End Try
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
@@ -399,7 +403,8 @@ Public Class Form1
     ''' <summary>
     ''' Weighted total per student: 肺活量 and 体重指数 weigh 0.15, the runs 0.2, and the other events 0.1.
     ''' The sum is divided by the weights of the events actually scored, so missing events do not
-    ''' lower the total. Example: 80 in 肺活量 and 90 in 50米跑 gives (12 + 18) / 0.35 = 85.7.
+    ''' lower the total; with none scored the total is 0. Example: 80 in 肺活量 and 90 in 50米跑
+    ''' gives (12 + 18) / 0.35 = 85.7.
     ''' </summary>
     Sub Fx_fx(ByVal zs As Integer)  '分析统计 20200115 zs =0 测试用 zs=1 现场使用
         Dim xx_nj As Integer
@@ -428,7 +433,7 @@ Public Class Form1
             If gds = 0 And gd_A_nj = 7 Then Exit While
             While Axsh.Cells(1, cs_xmbs).Value <> ""
                 If Axsh.Cells(1, cs_xmbs).Value = "成绩(权重)" Then
-                    zl = fbhs_xj / fbhs_zs  ' 计算加权数值
+                    If fbhs_zs > 0 Then zl = fbhs_xj / fbhs_zs  ' 计算加权数值
 
 
                     ' Format(0, ".#") would give a lone decimal point, so zero is written as "0".
@@ -493,7 +498,8 @@ Public Class Form1
         fbhs_bghb = 0
         While Axsh.Cells(1, cs_xmbs).Value <> ""
             ' Columns whose header contains "得分" get an average over non-empty cells in rows 2 to
-            ' gdm-1. It is written in columns 1 and 2 of the next summary row.
+            ' gdm-1, or 0 when all are empty. It is written in columns 1 and 2 of the next summary
+            ' row.
             If InStr(1, (Axsh.Cells(1, cs_xmbs).Text), "得分") > 0 Then  '计算平均分
                 Axsh.Cells(gd_A_nj, 1).Value = Axsh.Cells(1, cs_xmbs).Value & "平均分"
                 For xx_nj = 2 To gdm - 1
@@ -501,7 +507,7 @@ Public Class Form1
                     fbhs_zs = fbhs_zs + 1
                     fbhs_xj = fbhs_xj + Axsh.Cells(xx_nj, cs_xmbs).value
                 Next
-                fbhs_xj = fbhs_xj / fbhs_zs
+                If fbhs_zs > 0 Then fbhs_xj = fbhs_xj / fbhs_zs
                 Axsh.Cells(gd_A_nj, 2).Value = fbhs_xj
                 gd_A_nj = gd_A_nj + 1
             ElseIf InStr(1, (Axsh.Cells(1, cs_xmbs).Text), "等级") > 0 Then
