@@ -528,9 +528,10 @@ Public Class Form1
                             fbhs_bghb = fbhs_bghb + 1
                     End Select
                     ' The percentages are recomputed after each counted student, so the last pass
-                    ' leaves the totals for the whole column.
+                    ' leaves the totals for the whole column. Other texts (体重指数's 正常, say) aren't
+                    ' counted: a column with none of the four grades shows 0%.
                     fbhs_zs = fbhs_ahb + fbhs_bhb + fbhs_hhb + fbhs_bghb
-                    fbhs_xj = (fbhs_ahb / fbhs_zs) * 100
+                    If fbhs_zs > 0 Then fbhs_xj = (fbhs_ahb / fbhs_zs) * 100
                     Tb_name = ""
 
 
@@ -542,7 +543,7 @@ Public Class Form1
                     End If
                     Axsh.Cells(gd_7, 5).Value = Tb_name
 
-                    fbhs_xj = (fbhs_bhb / fbhs_zs) * 100
+                    If fbhs_zs > 0 Then fbhs_xj = (fbhs_bhb / fbhs_zs) * 100
                     Tb_name = ""
 
 
@@ -553,7 +554,7 @@ Public Class Form1
                         Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
                     End If
                     Axsh.Cells(gd_7, 6).Value = Tb_name
-                    fbhs_xj = (fbhs_hhb / fbhs_zs) * 100
+                    If fbhs_zs > 0 Then fbhs_xj = (fbhs_hhb / fbhs_zs) * 100
                     Tb_name = ""
 
 
@@ -564,7 +565,7 @@ Public Class Form1
                         Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
                     End If
                     Axsh.Cells(gd_7, 7).Value = Tb_name
-                    fbhs_xj = (fbhs_bghb / fbhs_zs) * 100
+                    If fbhs_zs > 0 Then fbhs_xj = (fbhs_bghb / fbhs_zs) * 100
                     Tb_name = ""
                     Tb_name = "不及格："
                     If fbhs_xj = 0 Then

@@ -120,7 +120,7 @@ Public Class Form1Tests
     <Fact>
     Sub Analysis_WeightedTotalsAveragesAndPercentages()
         Dim file As String = User.Results(
-            {"110101200801010011", "体重指数得分", 100, "肺活量", 3300, "50米跑", 8.0},
+            {"110101200801010011", "体重指数得分", 100, "体重指数等级", "正常", "肺活量", 3300, "50米跑", 8.0},
             {"110101200801010031", "肺活量", 2700},
             {"110101200801010022", "肺活量", 1800},
             {"110101200801010042", "肺活量", 1000},
@@ -134,6 +134,7 @@ Public Class Form1Tests
         Dim summary = Function(row As Integer, first As Integer, last As Integer) Enumerable.Range(first, last - first + 1).Select(Function(c) New DataFormatter().FormatCellValue(sheet.GetRow(row - 1).GetCell(c - 1)))
         Assert.Equal({"肺活量得分平均分", "60"}, summary(9, 1, 2))
         Assert.Equal({"立定跳远得分平均分", "0"}, summary(11, 1, 2))
+        Assert.Equal({"体重指数等级百分比", "优秀：0%", "良好：0%", "及格：0%", "不及格：0%"}, summary(8, 4, 8))
         Assert.Equal({"肺活量等级百分比", "优秀：25%", "良好：25%", "及格：25%", "不及格：25%"}, summary(9, 4, 8))
         Assert.Equal({"50米跑等级百分比", "优秀：100%", "良好：0%", "及格：0%", "不及格：0%"}, summary(10, 4, 8))
     End Sub
