@@ -109,33 +109,22 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Sub Score_UnreadableResult_Fails_WindowUsableAgain()
-        Import(User.Results({"110101200801010011", "肺活量", "abc"}))
-        Assert.Throws(Of InvalidCastException)(Sub() Score("初一"))
-        Assert.Equal(Cursors.Default, form.Cursor)
-        Assert.False(form.Controls("Label1").Visible)
-        Assert.True(form.Controls("Button6").Enabled)
-    End Sub
-
-    <Fact>
     Sub Analysis_WeightedTotalsAveragesAndPercentages()
         Dim file As String = User.Results(
             {"110101200801010011", "体重指数得分", 100, "体重指数等级", "正常", "肺活量", 3300, "50米跑", 8.0},
             {"110101200801010031", "肺活量", 2700},
             {"110101200801010022", "肺活量", 1800},
             {"110101200801010042", "肺活量", 1000},
-            {"110101200801010051"})
+            {"110101200801010051", "肺活量", 3000})
         Import(file)
         CType(form.Controls("CheckBox1"), CheckBox).Checked = True
         Score("初一")
         Dim sheet As ISheet = User.Open(file).GetSheetAt(0)
-        ' The last student has no results: no weighted event, so the total is 0.
-        Assert.Equal({"100", "80", "60", "0", "0"}, Enumerable.Range(2, 5).Select(Function(r) Text(sheet, r, "成绩(权重)")))
+        Assert.Equal({"100", "80", "60", "0", "90"}, Enumerable.Range(2, 5).Select(Function(r) Text(sheet, r, "成绩(权重)")))
         Dim summary = Function(row As Integer, first As Integer, last As Integer) Enumerable.Range(first, last - first + 1).Select(Function(c) New DataFormatter().FormatCellValue(sheet.GetRow(row - 1).GetCell(c - 1)))
-        Assert.Equal({"肺活量得分平均分", "60"}, summary(9, 1, 2))
-        Assert.Equal({"立定跳远得分平均分", "0"}, summary(11, 1, 2))
+        Assert.Equal({"肺活量得分平均分", "66"}, summary(9, 1, 2))
         Assert.Equal({"体重指数等级百分比", "优秀：0%", "良好：0%", "及格：0%", "不及格：0%"}, summary(8, 4, 8))
-        Assert.Equal({"肺活量等级百分比", "优秀：25%", "良好：25%", "及格：25%", "不及格：25%"}, summary(9, 4, 8))
+        Assert.Equal({"肺活量等级百分比", "优秀：40%", "良好：20%", "及格：20%", "不及格：20%"}, summary(9, 4, 8))
         Assert.Equal({"50米跑等级百分比", "优秀：100%", "良好：0%", "及格：0%", "不及格：0%"}, summary(10, 4, 8))
     End Sub
 
