@@ -607,9 +607,8 @@ Public Class Form1
         SaveFileDialog1.Title = "选择下载模板到指定文件夹并命名"
         SaveFileDialog1.Filter = "Excel|*.xls"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim d As String = SaveFileDialog1.FileName
             ' The template is expected next to the executable under this exact file name.
-            FileCopy(My.Application.Info.DirectoryPath & "\体育测试记录模板2020.xls", d)
+            FileCopy(My.Application.Info.DirectoryPath & "\体育测试记录模板2020.xls", SaveFileDialog1.FileName)
         End If
 
     End Sub
