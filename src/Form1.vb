@@ -411,7 +411,7 @@ Public Class Form1
         Dim gd_A_nj As Integer, cs_xmbs As Integer
         Dim fbhs_zs, fbhs_xj, zl As Single
         Dim gds, gdm, gd_7 As Integer
-        Dim Tb_name As String
+        Dim bfb_text As String
         gd_A_nj = 2
         cs_xmbs = 3
         fbhs_zs = 0
@@ -532,48 +532,38 @@ Public Class Form1
                     ' counted: a column with none of the four grades shows 0%.
                     fbhs_zs = fbhs_ahb + fbhs_bhb + fbhs_hhb + fbhs_bghb
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_ahb / fbhs_zs) * 100
-                    Tb_name = ""
-
-
-                    Tb_name = "优秀："
+                    bfb_text = "优秀："
                     If fbhs_xj = 0 Then
-                        Tb_name = Tb_name + "0%"
+                        bfb_text = bfb_text + "0%"
                     Else
-                        Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
+                        bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 5).Value = Tb_name
+                    Axsh.Cells(gd_7, 5).Value = bfb_text
 
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_bhb / fbhs_zs) * 100
-                    Tb_name = ""
-
-
-                    Tb_name = "良好："
+                    bfb_text = "良好："
                     If fbhs_xj = 0 Then
-                        Tb_name = Tb_name + "0%"
+                        bfb_text = bfb_text + "0%"
                     Else
-                        Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
+                        bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 6).Value = Tb_name
+                    Axsh.Cells(gd_7, 6).Value = bfb_text
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_hhb / fbhs_zs) * 100
-                    Tb_name = ""
-
-
-                    Tb_name = "及格："
+                    bfb_text = "及格："
                     If fbhs_xj = 0 Then
-                        Tb_name = Tb_name + "0%"
+                        bfb_text = bfb_text + "0%"
                     Else
-                        Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
+                        bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 7).Value = Tb_name
+                    Axsh.Cells(gd_7, 7).Value = bfb_text
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_bghb / fbhs_zs) * 100
-                    Tb_name = ""
-                    Tb_name = "不及格："
+                    bfb_text = "不及格："
                     If fbhs_xj = 0 Then
-                        Tb_name = Tb_name + "0%"
+                        bfb_text = bfb_text + "0%"
                     Else
-                        Tb_name = Tb_name + Format(fbhs_xj, ".#") + "%"
+                        bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 8).Value = Tb_name
+                    Axsh.Cells(gd_7, 8).Value = bfb_text
                 Next
                 ' The counters are reset per grade column so that columns do not add into each
                 ' other.
