@@ -410,7 +410,7 @@ Public Class Form1
         Dim xx_nj As Integer
         Dim gd_A_nj As Integer, cs_xmbs As Integer
         Dim fbhs_zs, fbhs_xj, zl As Single
-        Dim gds, gdm, gd_7 As Integer
+        Dim gds, gdm, gd_dj As Integer
         Dim bfb_text As String
         gd_A_nj = 2
         cs_xmbs = 3
@@ -487,7 +487,7 @@ Public Class Form1
         ' between the students and the summary.
         gdm = gd_A_nj
         gd_A_nj = gd_A_nj + 1
-        gd_7 = gd_A_nj  ' gd_7 = 等级统计所在行
+        gd_dj = gd_A_nj  ' gd_dj = 等级统计所在行
         fbhs_zs = 0
         fbhs_xj = 0
         cs_xmbs = 3
@@ -511,7 +511,7 @@ Public Class Form1
                 Axsh.Cells(gd_A_nj, 2).Value = fbhs_xj
                 gd_A_nj = gd_A_nj + 1
             ElseIf InStr(1, (Axsh.Cells(1, cs_xmbs).Text), "等级") > 0 Then
-                Axsh.Cells(gd_7, 4).Value = Axsh.Cells(1, cs_xmbs).Value & "百分比"
+                Axsh.Cells(gd_dj, 4).Value = Axsh.Cells(1, cs_xmbs).Value & "百分比"
                 For xx_nj = 2 To gdm - 1
                     If Axsh.Cells(xx_nj, cs_xmbs).Text = "" Then Continue For
                     Dim fbhs_dj As String
@@ -538,7 +538,7 @@ Public Class Form1
                     Else
                         bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 5).Value = bfb_text
+                    Axsh.Cells(gd_dj, 5).Value = bfb_text
 
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_bhb / fbhs_zs) * 100
                     bfb_text = "良好："
@@ -547,7 +547,7 @@ Public Class Form1
                     Else
                         bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 6).Value = bfb_text
+                    Axsh.Cells(gd_dj, 6).Value = bfb_text
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_hhb / fbhs_zs) * 100
                     bfb_text = "及格："
                     If fbhs_xj = 0 Then
@@ -555,7 +555,7 @@ Public Class Form1
                     Else
                         bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 7).Value = bfb_text
+                    Axsh.Cells(gd_dj, 7).Value = bfb_text
                     If fbhs_zs > 0 Then fbhs_xj = (fbhs_bghb / fbhs_zs) * 100
                     bfb_text = "不及格："
                     If fbhs_xj = 0 Then
@@ -563,7 +563,7 @@ Public Class Form1
                     Else
                         bfb_text = bfb_text + Format(fbhs_xj, ".#") + "%"
                     End If
-                    Axsh.Cells(gd_7, 8).Value = bfb_text
+                    Axsh.Cells(gd_dj, 8).Value = bfb_text
                 Next
                 ' The counters are reset per grade column so that columns do not add into each
                 ' other.
@@ -571,7 +571,7 @@ Public Class Form1
                 fbhs_bhb = 0
                 fbhs_hhb = 0
                 fbhs_bghb = 0
-                gd_7 = gd_7 + 1
+                gd_dj = gd_dj + 1
             End If '等级统计结束
             cs_xmbs = cs_xmbs + 1
             ' Clears the sums before the next header so that each average starts from zero.
