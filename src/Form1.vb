@@ -278,7 +278,7 @@ Public Class Form1
                                 ElseIf xmmc = "1000米跑" Or xmmc = "800米跑" Or xmmc = "50米×8往返跑" Then
                                     If fbhs_dy = Nothing Then Exit While ' 如果学生成绩为空，则不判定等级，跳出
                                     Dim h_m, h_m1 As String
-                                    Dim M_m3, M_m4 As Integer
+                                    Dim M_cj, M_bz As Integer
                                     ' Timed runs are compared as whole numbers. Apostrophes are
                                     ' removed from both values, and the threshold also loses its
                                     ' last character. For example, a threshold "2150" becomes 215,
@@ -287,9 +287,9 @@ Public Class Form1
                                     h_m1 = Bxsh.Cells(gd1, tm_b).Value '初始化标准表中的成绩格式
                                     h_m1 = Replace(h_m1, "'", "")
                                     h_m = Mid(h_m1, 1, Len(h_m1) - 1)  '  Len()函数计算文本文字的长度 舍弃一位数
-                                    M_m3 = Int(fbhs_dy) '取fbhs_dy 的整数部分
-                                    M_m4 = Int(h_m)
-                                    If M_m3 <= M_m4 Then  ' 优秀
+                                    M_cj = Int(fbhs_dy) '取fbhs_dy 的整数部分
+                                    M_bz = Int(h_m)
+                                    If M_cj <= M_bz Then  ' 优秀
                                         Axsh.Cells(gd, cs_xmbs + 1).Value = Bxsh.Cells(gd1, 2).Value
                                         If Bxsh.Cells(gd1, 2).Value >= 90 Then
                                             Axsh.Cells(gd, cs_xmbs + 2).Value = "优秀"
@@ -361,14 +361,14 @@ Public Class Form1
                                 ElseIf xmmc = "1000米跑" Or xmmc = "800米跑" Or xmmc = "50米×8往返跑" Then
                                     If fbhs_dy = Nothing Then Exit While ' 如果学生成绩为空，则不判定等级，跳出
                                     Dim h_m, h_m1 As String
-                                    Dim M_m3, M_m4 As Integer
+                                    Dim M_cj, M_bz As Integer
                                     fbhs_dy = Replace(fbhs_dy, "'", "")
                                     h_m1 = Gxsh.Cells(gd1, tm_b).Value '初始化标准表中的成绩格式
                                     h_m1 = Replace(h_m1, "'", "")
                                     h_m = Mid(h_m1, 1, Len(h_m1) - 1)  '  Len()函数计算文本文字的长度 舍弃一位数
-                                    M_m3 = Int(fbhs_dy) '取fbhs_dy 的整数部分
-                                    M_m4 = Int(h_m)
-                                    If M_m3 <= M_m4 Then  ' 优秀
+                                    M_cj = Int(fbhs_dy) '取fbhs_dy 的整数部分
+                                    M_bz = Int(h_m)
+                                    If M_cj <= M_bz Then  ' 优秀
                                         Axsh.Cells(gd, cs_xmbs + 1).Value = Gxsh.Cells(gd1, 2).Value
                                         If Gxsh.Cells(gd1, 2).Value >= 90 Then
                                             Axsh.Cells(gd, cs_xmbs + 2).Value = "优秀"
