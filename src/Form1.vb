@@ -169,7 +169,7 @@ Public Class Form1
     Sub Pf_pf(ByVal zc As Integer)  '开始评分   zc=标表参数评分 zc=0  标准表生成表及成绩  zc=1 
         Dim gds, tm_b As Integer
         Dim gd1 As Integer, cs_xmbs As Integer, gd As Integer
-        Dim cs_xmmc, fbhs_dy, fbhs_zy As String
+        Dim xs_xjh, fbhs_dy, fbhs_zy As String
         cs_xmbs = 3
         m_bol = True
         ' Clears fills left by an earlier run before new marks are added.
@@ -210,11 +210,11 @@ Public Class Form1
                     ' When the flag is 0 (Reg_ed failed), only rows 2 to 6 are scored and the rest
                     ' of the sheet is untouched.
                     If gds = 0 And gd = 7 Then Exit While  '当zc=0时只处理前几行
-                    cs_xmmc = Axsh.Cells(gd, 1).Value
+                    xs_xjh = Axsh.Cells(gd, 1).Value
                     ' The 18th character of column A picks the table: an odd digit uses the 男生
                     ' sheet (Bxsh), and any other character, including none when the text is
                     ' shorter, uses the 女生 sheet (Gxsh).
-                    fbhs_zy = Mid(cs_xmmc, 18, 1)
+                    fbhs_zy = Mid(xs_xjh, 18, 1)
                     Select Case fbhs_zy
                         Case "1", "3", "5", "7", "9"
                             ' Layout of a standard sheet: row 1 holds grade names from column 3,
